@@ -1,0 +1,36 @@
+Public Enum enumPath
+	Attachments
+	Backup
+	Layouts
+	Queries
+	Reports
+	Templates
+	PAD
+End Enum
+
+Public Enum enumNames
+	ContactDetailView
+	ContactDetailToolBar
+	ContactListView
+	ContactListToolBar
+	GroupDetailView
+	GroupDetailToolBar
+	GroupListView
+	GroupListToolBar
+	CompanyDetailView
+	CompanyDetailToolBar
+	CompanyListView
+	CompanyListToolBar
+	OpportunityListView
+	OpportunityView
+	TaskView
+	CalendarView
+End Enum
+
+Public Enum enumActVersion
+	German
+	US
+	Dutch
+	French
+	Spanish
+End Enum

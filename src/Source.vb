@@ -1,0 +1,9 @@
+Public Enum Source
+    Contact
+    Company
+    Group
+    History
+    Opportunity
+    Product
+    Unknown
+End Enum

@@ -1,0 +1,60 @@
+Imports Janus.Windows.GridEX.EditControls
+Partial Class formMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents EditBoxRegName1 As EditBox
+    Friend WithEvents EditBoxRegName2 As EditBox
+    Friend WithEvents EditBoxRegName3 As EditBox
+    Friend WithEvents EditBoxRegKey As EditBox
+    Friend WithEvents cmdRegister As Janus.Windows.EditControls.UIButton
+    Friend WithEvents GridField As Janus.Windows.GridEX.GridEX
+    Friend WithEvents cmdFieldLoad As Janus.Windows.EditControls.UIButton
+    Friend WithEvents cmdFieldDefSave As Janus.Windows.EditControls.UIButton
+    Friend WithEvents cmdFieldSave As Janus.Windows.EditControls.UIButton
+    Friend WithEvents ProgressBarMain As Janus.Windows.EditControls.UIProgressBar
+    Friend WithEvents cmdProgressBreak As Janus.Windows.EditControls.UIButton
+    Friend WithEvents TimerProgress As System.Windows.Forms.Timer
+    Friend WithEvents OpenFileDialog As OpenFileDialog
+    Friend WithEvents SaveFileDialog As SaveFileDialog
+    Friend WithEvents ComboNotesDate As Janus.Windows.CalendarCombo.CalendarCombo
+    Friend WithEvents cmdLangDeutsch As Janus.Windows.EditControls.UIButton
+    Friend WithEvents cmdLangEnglish As Janus.Windows.EditControls.UIButton
+    Friend WithEvents lblKontakt As Label
+    Friend WithEvents lblVersion As Label
+    Friend WithEvents cmdMail As Janus.Windows.EditControls.UIButton
+    Friend WithEvents cmdHomePage As Janus.Windows.EditControls.UIButton
+    Friend WithEvents Label2 As Label
+    Friend WithEvents Label1 As Label
+    Friend WithEvents linkeMail As LinkLabel
+    Friend WithEvents linkWebsite As LinkLabel
+    Friend WithEvents PictureBox1 As PictureBox
+    Friend WithEvents TimerStart As System.Windows.Forms.Timer
+    Friend WithEvents ComboHistoryDate As Janus.Windows.CalendarCombo.CalendarCombo
+    Friend WithEvents LabelHistoryDate As Label
+    Friend WithEvents CheckBoxAddHistory As Janus.Windows.EditControls.UICheckBox
+    Friend WithEvents ComboActivityDate As Janus.Windows.CalendarCombo.CalendarCombo
+    Friend WithEvents labelActivityDate As Label
+    Friend WithEvents CheckBoxAddActivities As Janus.Windows.EditControls.UICheckBox
+    Friend WithEvents CheckboxLeadingZeros As Janus.Windows.EditControls.UICheckBox
+    Friend WithEvents CheckBoxAddContacts As Janus.Windows.EditControls.UICheckBox
+    Friend WithEvents lblStatus As Label
+    Friend WithEvents comboGroup As Janus.Windows.EditControls.UIComboBox
+    Friend WithEvents optCurrentLookUp As Janus.Windows.EditControls.UIRadioButton
+    Friend WithEvents ComboActivityDateEnd As Janus.Windows.CalendarCombo.CalendarCombo
+    Friend WithEvents labelActivityDateEnd As Label
+    Friend WithEvents udHistory As Janus.Windows.GridEX.EditControls.IntegerUpDown
+    Friend WithEvents chkLastHistories As Janus.Windows.EditControls.UICheckBox
+    Friend WithEvents LabelEntriesHistory As Label
+    Friend WithEvents udNotes As Janus.Windows.GridEX.EditControls.IntegerUpDown
+    Friend WithEvents chkLastNotes As Janus.Windows.EditControls.UICheckBox
+    Friend WithEvents LabelEntriesNotes As Label
+    Friend WithEvents optGroup As Janus.Windows.EditControls.UIRadioButton
+    Friend WithEvents cmdActivityTypes As Janus.Windows.EditControls.UIButton
+    Friend WithEvents comboOutlookFolderCalendar As Janus.Windows.EditControls.UIComboBox
+    Friend WithEvents comboOutlookFolderTask As Janus.Windows.EditControls.UIComboBox
+    Friend WithEvents ImageList1 As ImageList
+    Friend WithEvents PictureBox2 As PictureBox
+    Friend WithEvents PictureBox3 As PictureBox
+    Friend WithEvents PictureBox4 As PictureBox
+    Friend WithEvents chkSuppressCountryCode As Janus.Windows.EditControls.UICheckBox
+End Class
