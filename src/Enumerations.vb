@@ -34,3 +34,36 @@ Public Enum enumActVersion
 	French
 	Spanish
 End Enum
+
+Public Enum eNoteLookup
+	eCallAttempted
+	eCallCompleted
+	eCallReceived
+	eFieldChanged
+	eLookedUp
+	eSentLetter
+	eMeetingHeld
+	eMeetingNotHeld
+	eToDoDone
+	eToDoNotDone
+	eTimer
+	eCallErased
+	eContactDeleted
+	eContactChanged
+	eActivityChanged
+	eActivityDeleted
+	eSentEmail
+	eLeftMessage
+	eFaxSent
+	eSentSync
+	eReceivedSync
+	eReplaceFieldLog
+	eToDoErased
+	eMeetingErased
+	eError
+	eWonSale
+	eLostSale
+	eNoteInLayout
+	eAttachmentInLayout
+	eEmailInLayout
+End Enum

@@ -195,7 +195,7 @@ Partial Public Class formMain
                 ' Group mode needs a chosen group. The message is in German or English depending
                 ' on the Act language.
                 If Me.comboGroup.Text = "" Then
-                    If AM.GetLanguage = enumActVersion.de Then
+                    If AM.GetLanguage = enumActVersion.German Then
                         MsgBox("Bitte wählen Sie eine Gruppe aus.", MsgBoxStyle.Exclamation, Me.Text)
                     Else
                         MsgBox("Please choose a group.", MsgBoxStyle.Exclamation, Me.Text)
@@ -1451,7 +1451,7 @@ Partial Public Class formMain
                                     For Each ho In hl
                                         int_CountNote = int_CountNote + 1
 
-                                        If ho.StartTime >= Logic.Config.DateNotes Or Me.chkLastHistories.Checked = True Then
+                                        If ho.StartTime >= Logic.Config.DateHistories Or Me.chkLastHistories.Checked = True Then
 
                                             If ho.RegardingAndDetails.StartsWith("{\") Then
                                                 rtbConvert.Rtf = ho.RegardingAndDetails
