@@ -166,7 +166,7 @@ Namespace Janus.Windows.EditControls
             Dim list = _owner.BaseItems
             If Not _owner.Sorted Then Return list.Add(item)
             Dim i = 0
-            While i < list.Count AndAlso UIComboBox.CompareText(Me(i), item) <= 0
+            While i < list.Count AndAlso String.Compare(Me(i).Text, item.Text, StringComparison.CurrentCulture) <= 0
                 i += 1
             End While
             list.Insert(i, item)
@@ -201,7 +201,6 @@ Namespace Janus.Windows.EditControls
 
         Public Sub New()
             Items = New UIComboBoxItemCollection(Me)
-            DropDownStyle = ComboBoxStyle.DropDown
         End Sub
 
         Public Property VisualStyle As VisualStyle
@@ -214,10 +213,6 @@ Namespace Janus.Windows.EditControls
                 Return MyBase.Items
             End Get
         End Property
-
-        Friend Shared Function CompareText(a As UIComboBoxItem, b As UIComboBoxItem) As Integer
-            Return String.Compare(a.Text, b.Text, StringComparison.CurrentCulture)
-        End Function
 
         Public Property ComboStyle As ComboStyle
             Get
@@ -238,16 +233,7 @@ Namespace Janus.Windows.EditControls
                 _sorted = v
                 If Not v OrElse BaseItems.Count < 2 Then Return
                 Dim sel = SelectedItem
-                Dim arr(BaseItems.Count - 1) As UIComboBoxItem
-                BaseItems.CopyTo(arr, 0)
-                ' Insertion sort keeps items with equal texts in their order.
-                For i = 1 To arr.Length - 1
-                    Dim x = arr(i), j = i - 1
-                    While j >= 0 AndAlso CompareText(arr(j), x) > 0
-                        arr(j + 1) = arr(j) : j -= 1
-                    End While
-                    arr(j + 1) = x
-                Next
+                Dim arr = BaseItems.Cast(Of UIComboBoxItem)().OrderBy(Function(i) i.Text, StringComparer.CurrentCulture).ToArray()
                 _quiet = True
                 Try
                     BeginUpdate()

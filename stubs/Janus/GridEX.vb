@@ -261,11 +261,6 @@ Namespace Janus.Windows.GridEX
             Me.New()
             Me.Source = source
         End Sub
-
-        Public Overrides Function Clone() As Object
-            Dim c = CType(MyBase.Clone(), ValueListColumn)
-            Return New ValueListColumn(Source) With {.Name = c.Name, .DataPropertyName = c.DataPropertyName, .HeaderText = c.HeaderText, .Width = c.Width}
-        End Function
     End Class
 
     Friend Class ValueListCell
