@@ -26,7 +26,6 @@ Namespace Janus.Windows.EditControls
         Private _imageSize As New Size(16, 16)
         Private _toolTip As ToolTip
         Private _toolTipText As String = ""
-        Private _textAlignment As TextAlignment
 
         Public Sub New()
             TextImageRelation = TextImageRelation.ImageBeforeText
@@ -60,14 +59,6 @@ Namespace Janus.Windows.EditControls
         End Property
 
         Public Property TextHorizontalAlignment As TextAlignment
-            Get
-                Return _textAlignment
-            End Get
-            Set(v As TextAlignment)
-                _textAlignment = v
-                TextAlign = ContentAlignment.MiddleLeft
-            End Set
-        End Property
 
         Public Property ToolTipText As String
             Get
