@@ -21,16 +21,16 @@ Public Module TestHost
     Private BoxTimer As Timer
 
     ''' <summary>
-    ''' Clears the settings files, the mailbox (unless kept) and the shared settings, then loads
+    ''' Clears the settings files and the mailbox (unless kept) and the shared settings, then loads
     ''' the plug-in on the data file and waits until its start has run.
     ''' </summary>
-    Public Function StartPlugin(Optional ByVal DataFile As String = Nothing, Optional ByVal KeepMailbox As Boolean = False) As formMain
+    Public Function StartPlugin(Optional ByVal DataFile As String = Nothing, Optional ByVal KeepMailbox As Boolean = False, Optional ByVal KeepSettings As Boolean = False) As formMain
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
             f.Close()
         Next
         IO.Directory.CreateDirectory(PluginDir)
         For Each f As String In IO.Directory.GetFiles(PluginDir, "ActLook_*")
-            IO.File.Delete(f)
+            If Not KeepSettings Then IO.File.Delete(f)
         Next
         If Not KeepMailbox Then IO.File.Delete(MailboxFile)
         Environment.SetEnvironmentVariable("OUTLOOK_MAILBOX", MailboxFile)
