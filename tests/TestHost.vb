@@ -16,6 +16,8 @@ Public Module TestHost
     Public Messages As New List(Of String)
     ''' <summary>The answer given to each question (Yes/No boxes); others get OK.</summary>
     Public Answer As DialogResult = DialogResult.Yes
+    ''' <summary>What to do in the next dialog of the plug-in's own that opens; used once.</summary>
+    Public DialogAction As Action(Of Form)
 
     Private ReadOnly ConfigDefaults As Dictionary(Of FieldInfo, Object) = GetType(Logic.Config).GetFields(BindingFlags.Public Or BindingFlags.Static).ToDictionary(Function(f) f, Function(f) f.GetValue(Nothing))
     Private BoxTimer As Timer
@@ -68,6 +70,10 @@ Public Module TestHost
                 Messages.Add(CStr(f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
                 Dim Buttons As MessageBoxButtons = CType(f.GetType.GetField("msgbox_buttons", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), MessageBoxButtons)
                 f.DialogResult = If(Buttons = MessageBoxButtons.YesNo, Answer, DialogResult.OK)
+            ElseIf f.Modal AndAlso f.Visible AndAlso DialogAction IsNot Nothing Then
+                Dim Action As Action(Of Form) = DialogAction
+                DialogAction = Nothing
+                Action(f)
             End If
         Next
     End Sub
