@@ -374,6 +374,7 @@ Partial Public Class formMain
             v = System.Reflection.Assembly.GetExecutingAssembly.GetName.Version
             str = gLicenser.KeyData.Name1.Trim
             Text = "ActLook " & v.Major.ToString & "." & Format(v.Minor, "00") & AppStr.GUI.LicenseInfo.Replace("#1", gLicenser.KeyData.Licenses).Replace("#2", str)
+            LicenseToGUI(False)
         Catch
             ' Box-Header in Free Version anpassen
         End Try
