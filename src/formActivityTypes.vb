@@ -6,7 +6,7 @@
 Public Class formActivityTypes
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents PanelTypes As TableLayoutPanel
+    Friend WithEvents PanelTypes As Panel
     Friend WithEvents cmdOK As Janus.Windows.EditControls.UIButton
     Friend WithEvents cmdCancel As Janus.Windows.EditControls.UIButton
     ''' <summary>One combo per activity type; its Tag holds the type's GUID.</summary>
@@ -19,6 +19,7 @@ Public Class formActivityTypes
             Dim strID As String = t.ActivityTypeGuid.ToString
             Dim Combo As New Janus.Windows.EditControls.UIComboBox
             Combo.ComboStyle = Janus.Windows.EditControls.ComboStyle.DropDownList
+            Combo.Location = New Point(170, 26 * Combos.Count)
             Combo.Width = 150
             Combo.Tag = strID
             Combo.Items.Add(AppStr.GUI.OlNone, 0)
@@ -32,14 +33,14 @@ Public Class formActivityTypes
             Else
                 Combo.SelectedIndex = 2
             End If
-            PanelTypes.Controls.Add(New Label With {.Text = t.Name, .AutoSize = True, .Anchor = AnchorStyles.Left})
+            PanelTypes.Controls.Add(New Label With {.Text = t.Name, .Location = New Point(0, 26 * Combos.Count + 3), .Size = New Size(165, 20)})
             PanelTypes.Controls.Add(Combo)
             Combos.Add(Combo)
         Next
     End Sub
 
     Private Sub InitializeComponent()
-        PanelTypes = New TableLayoutPanel With {.ColumnCount = 2, .AutoScroll = True, .Location = New Point(12, 12), .Size = New Size(330, 230)}
+        PanelTypes = New Panel With {.AutoScroll = True, .Location = New Point(12, 12), .Size = New Size(330, 230)}
         cmdOK = New Janus.Windows.EditControls.UIButton With {.Text = "OK", .Location = New Point(186, 250), .Size = New Size(75, 23)}
         cmdCancel = New Janus.Windows.EditControls.UIButton With {.Text = AppStr.GUI.cmdCancel, .Location = New Point(267, 250), .Size = New Size(75, 23), .DialogResult = DialogResult.Cancel}
         ClientSize = New Size(354, 285)
