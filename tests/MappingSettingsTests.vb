@@ -108,6 +108,23 @@ Public Class MappingSettingsTests
     End Sub
 
     <Fact>
+    Public Sub LogFileIsWrittenOnlyWithLogSetting()
+        Dim LogFile As String = IO.Path.Combine(PluginDir, "Actlook_" & Environ("USERNAME") & ".log")
+        IO.Directory.CreateDirectory(PluginDir)
+        IO.File.Delete(LogFile)
+        Try
+            Logic.Config.WithLog = False
+            Logic.Log("quiet")
+            Assert.False(IO.File.Exists(LogFile))
+            Assert.True(Logic.LoadConfig(TempFile("<ActLookConfig><WithLog>true</WithLog></ActLookConfig>")))
+            Logic.Log("heard")
+            Assert.EndsWith(" : heard", IO.File.ReadAllText(LogFile).TrimEnd)
+        Finally
+            Logic.Config.WithLog = False
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub LoadConfigKeepsGoingOnBadValues()
         Dim Name As String = TempFile("<ActLookConfig><DateNotes>garbage</DateNotes><CountryCodePrefix>2x</CountryCodePrefix>" &
                                       "<LastEntriesNotes>many</LastEntriesNotes><SetMarks>yes</SetMarks><Unknown>1</Unknown></ActLookConfig>")
