@@ -5,15 +5,8 @@
 Public Class ActivityDialogTests
 
     Private Shared Function Subjects(ByVal Folder As String) As List(Of String)
-        Return Mailbox().Descendants("Folder").First(Function(f) f.@Name = Folder).Elements().Select(Function(e) e.<Subject>.Value).ToList
+        Return Items(Folder).Select(Function(e) e.<Subject>.Value).ToList
     End Function
-
-    Private Shared Sub ExportActivities(ByVal Main As formMain)
-        Main.CheckBoxAddActivities.Checked = True
-        Main.ComboActivityDate.Value = Now.Date
-        Main.ComboActivityDateEnd.Value = Now.Date.AddDays(14)
-        Main.cmdOutlookExport.PerformClick()
-    End Sub
 
     Private Shared Sub Choose(ByVal Dialog As formActivityTypes, ByVal TypeName As String, ByVal Choice As Integer)
         Dim Index As Integer = Dialog.PanelTypes.Controls.IndexOf(Dialog.PanelTypes.Controls.OfType(Of Label).First(Function(l) l.Text = TypeName))

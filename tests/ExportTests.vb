@@ -4,20 +4,9 @@
 ''' </summary>
 Public Class ExportTests
 
-    Private Shared Function Items(ByVal Folder As String) As List(Of XElement)
-        Return Mailbox().Descendants("Folder").First(Function(f) f.@Name = Folder).Elements().Where(Function(e) e.Name <> "Folder").ToList
-    End Function
-
     Private Shared Function TypeID(ByVal Main As formMain, ByVal Name As String) As String
         Return Main.AM.AppFramework.Activities.GetActivityTypes().First(Function(t) t.Name = Name).ActivityTypeGuid.ToString
     End Function
-
-    Private Shared Sub ExportActivities(ByVal Main As formMain)
-        Main.CheckBoxAddActivities.Checked = True
-        Main.ComboActivityDate.Value = Now.Date
-        Main.ComboActivityDateEnd.Value = Now.Date.AddDays(14)
-        Main.cmdOutlookExport.PerformClick()
-    End Sub
 
     <Fact>
     Public Sub ExportCreatesContactsThenUpdatesThem()

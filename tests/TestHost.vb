@@ -83,4 +83,17 @@ Public Module TestHost
         Return XDocument.Load(MailboxFile)
     End Function
 
+    ''' <summary>The items of the mailbox folder of this name, without its subfolders.</summary>
+    Public Function Items(ByVal Folder As String) As List(Of XElement)
+        Return Mailbox().Descendants("Folder").First(Function(f) f.@Name = Folder).Elements().Where(Function(e) e.Name <> "Folder").ToList
+    End Function
+
+    ''' <summary>Exports with activities from today to two weeks ahead.</summary>
+    Public Sub ExportActivities(ByVal Main As formMain)
+        Main.CheckBoxAddActivities.Checked = True
+        Main.ComboActivityDate.Value = Now.Date
+        Main.ComboActivityDateEnd.Value = Now.Date.AddDays(14)
+        Main.cmdOutlookExport.PerformClick()
+    End Sub
+
 End Module
