@@ -30,6 +30,10 @@ Public Module TestHost
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
             f.Close()
         Next
+        ' The closed windows' fonts and images are finalized now, while nothing draws: one run ended
+        ' in a libgdiplus heap corruption found while the finalizer thread freed a font.
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
         IO.Directory.CreateDirectory(PluginDir)
         For Each f As String In IO.Directory.GetFiles(PluginDir, "ActLook_*")
             If Not KeepSettings Then IO.File.Delete(f)
