@@ -908,7 +908,7 @@ Public Class AppStr
             ActNoteDescriptions(eNoteLookup.eError) = "Error"
             ActNoteDescriptions(eNoteLookup.eWonSale) = "Closed/Won sale"
             ActNoteDescriptions(eNoteLookup.eLostSale) = "Lost sale"
-            ActNoteDescriptions(eNoteLookup.eNoteInLayout) = "None"
+            ActNoteDescriptions(eNoteLookup.eNoteInLayout) = "Note"
             ActNoteDescriptions(eNoteLookup.eAttachmentInLayout) = "Attachment"
             ActNoteDescriptions(eNoteLookup.eEmailInLayout) = "E-mail"
 

@@ -264,12 +264,12 @@ Public Class Logic
                             ElseIf nodechild.Name.Equals("ActUsername") Then
                                 Config.ActUsername = nodechild.InnerText
                             ElseIf nodechild.Name.Equals("ActPassword") Then
-                                Config.ActPassword = nodechild.InnerText
+                                Config.ActPassword = UnprotectPassword(nodechild.InnerText)
 
                             ElseIf nodechild.Name.Equals("ProfileName") Then
                                 Config.ProfileName = nodechild.InnerText
                             ElseIf nodechild.Name.Equals("ProfilePassword") Then
-                                Config.ProfilePassword = nodechild.InnerText
+                                Config.ProfilePassword = UnprotectPassword(nodechild.InnerText)
 
                             End If
                         End If
@@ -350,10 +350,10 @@ Public Class Logic
 
                 xtWriter.WriteElementString("ActPADFile", Config.ActPADFile)
                 xtWriter.WriteElementString("ActUsername", Config.ActUsername)
-                xtWriter.WriteElementString("ActPassword", Config.ActPassword)
+                xtWriter.WriteElementString("ActPassword", ProtectPassword(Config.ActPassword))
 
                 xtWriter.WriteElementString("ProfileName", Config.ProfileName)
-                xtWriter.WriteElementString("ProfilePassword", Config.ProfilePassword)
+                xtWriter.WriteElementString("ProfilePassword", ProtectPassword(Config.ProfilePassword))
 
                 xtWriter.WriteEndElement()
                 xtWriter.WriteEndDocument()
@@ -374,13 +374,30 @@ Public Class Logic
         Return blnRes
     End Function
 
+    ' Passwords are kept in the settings file encrypted for the current Windows user, so other
+    ' users of the shared plug-in folder cannot read them.
+    Private Shared Function ProtectPassword(ByVal Password As String) As String
+        If Password = "" Then Return ""
+        Return Convert.ToBase64String(System.Security.Cryptography.ProtectedData.Protect(System.Text.Encoding.UTF8.GetBytes(Password), Nothing, System.Security.Cryptography.DataProtectionScope.CurrentUser))
+    End Function
+
+    ' A value that does not decrypt is a password in plain text, from an older settings file or
+    ' written by hand; it is kept as it is and encrypted at the next save.
+    Private Shared Function UnprotectPassword(ByVal Stored As String) As String
+        Try
+            Return System.Text.Encoding.UTF8.GetString(System.Security.Cryptography.ProtectedData.Unprotect(Convert.FromBase64String(Stored), Nothing, System.Security.Cryptography.DataProtectionScope.CurrentUser))
+        Catch ex As Exception
+            Return Stored
+        End Try
+    End Function
+
     Public Shared Sub Log(ByVal Message As String)
         If Config.WithLog Then
             Try
-                ' The path is built from StartupPath on every call instead of from
-                ' AppStr.Path.Log, so logging needs no earlier GetAppPath. The file is opened in
-                ' append mode and closed after each message, and write errors are dropped.
-                Dim strFName As String = Application.StartupPath & "\PlugIns\Actlook_" & Environ("USERNAME") & ".log"
+                ' The path is AppStr.Path.Log from GetAppPath, which runs before LoadConfig can
+                ' set WithLog. The file is opened in append mode and closed after each message,
+                ' and write errors are dropped.
+                Dim strFName As String = AppStr.Path.Log
                 Dim SWriter As New System.IO.StreamWriter(strFName, True, System.Text.Encoding.UTF8)
                 SWriter.WriteLine(Now.ToString & " : " & Message)
                 SWriter.Close()
@@ -487,9 +504,9 @@ Public Class Logic
             Return False
         Else
             ' The first OrgIdAddOn.Length characters are dropped without being compared. The rest
-            ' must parse as a Guid for True.
-            strID = strID.Substring(AppStr.Logic.OrgIdAddOn.Length)
+            ' must parse as a Guid for True; a shorter key is False.
             Try
+                strID = strID.Substring(AppStr.Logic.OrgIdAddOn.Length)
                 Dim aguid As New Guid(strID)
                 Return True
             Catch Ex As Exception
@@ -598,7 +615,7 @@ Public Class Logic
 
                     Dim Number As Act.Framework.Phones.PhoneNumber =
                         CType(AF.PhoneManager.GetPhoneNumberFieldDescriptor(FieldName).GetValue(Contact), Act.Framework.Phones.PhoneNumber)
-                    Dim strOL As String
+                    Dim strOL As String = ""
                     ' This block only logs. When Number is Nothing, reading CountryCode throws and
                     ' the exception is swallowed here.
                     Try
@@ -657,17 +674,16 @@ Public Class Logic
                             If Config.SuppressCountryCodes Then
                                 strOL = PhoneNr
                             Else
-                                ' For country code 49, value 0 writes "+49 ", 1 writes "0049 " and
-                                ' 2 writes "49 " before the number. Any other value leaves strOL
-                                ' unset, the Replace below then throws, and the outer handler
-                                ' returns an empty string.
+                                ' For country code 49, value 1 writes "0049 " and 2 writes "49 "
+                                ' before the number. 0 and any other value write "+49 ", as the
+                                ' option buttons show it.
                                 Select Case Config.CountryCodePrefix
-                                    Case 0
-                                        strOL = "+" & Number.CountryCode.ToString & " " & PhoneNr
                                     Case 1
                                         strOL = "00" & Number.CountryCode.ToString & " " & PhoneNr
                                     Case 2
                                         strOL = Number.CountryCode.ToString & " " & PhoneNr
+                                    Case Else
+                                        strOL = "+" & Number.CountryCode.ToString & " " & PhoneNr
                                 End Select
                             End If
                         Else

@@ -10,8 +10,7 @@ Partial Public Class formMain
         If Config.WithLog Then
             Try
                 Dim Log As System.IO.StreamWriter
-                Dim LogFileName As String = System.Windows.Forms.Application.StartupPath & _
-                                            "\PlugIns\Actlook_" & Environ("USERNAME") & ".log"
+                Dim LogFileName As String = AppStr.Path.Log
                 Log = New System.IO.StreamWriter(LogFileName, True, System.Text.Encoding.UTF8)
                 Log.WriteLine(Now.ToString & " : " & Message)
                 Log.Close()

@@ -187,8 +187,8 @@ Partial Public Class formMain
 
                 End Try
 
-                If oRange.item(i) IsNot Nothing Then
-                    colItem = oRange.item(i)
+                colItem = oRange.item(i)
+                If colItem IsNot Nothing Then
                     If colItem.OrganizationalIDNumber IsNot Nothing Then
                         ' Only items whose OrganizationalIDNumber passes Logic.IsIDKey are
                         ' deleted; every other contact in the folder stays.

@@ -22,9 +22,9 @@ Partial Public Class formMain
 
     Private Sub cmdManual_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdManual.Click
         Try
-            Shell(AppStr.Path.Manual, AppWinStyle.MinimizedFocus)
+            System.Diagnostics.Process.Start(AppStr.Path.Manual)
         Catch ex As Exception
-
+            clsLog.Show(ex.Message, MsgBoxStyle.Exclamation)
         End Try
 
     End Sub
@@ -33,7 +33,7 @@ Partial Public Class formMain
         Try
             Shell(AppStr.Path.Update, AppWinStyle.MinimizedFocus)
         Catch ex As Exception
-
+            clsLog.Show(AppStr.ErrorMsg.CantOpenUpdateExe, MsgBoxStyle.Exclamation)
         End Try
 
     End Sub

@@ -84,6 +84,7 @@ Public Class DeleteRefreshTests
         Assert.True(Logic.IsIDKey(AppStr.Logic.OrgIdAddOn & Guid.NewGuid.ToString))
         Assert.False(Logic.IsIDKey(AppStr.Logic.OrgIdAddOn & "4711"))
         Assert.False(Logic.IsIDKey("  "))
+        Assert.False(Logic.IsIDKey("K-12"))
         Assert.True(Logic.IsOldIDKey("0123456789abcdefABCDEF01"))
         Assert.False(Logic.IsOldIDKey("0123456789abcdefABCDEF0G"))
         Assert.False(Logic.IsOldIDKey("0123456789abcdef"))

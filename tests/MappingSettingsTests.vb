@@ -109,7 +109,8 @@ Public Class MappingSettingsTests
 
     <Fact>
     Public Sub LogFileIsWrittenOnlyWithLogSetting()
-        Dim LogFile As String = IO.Path.Combine(PluginDir, "Actlook_" & Environ("USERNAME") & ".log")
+        Logic.GetAppPath()
+        Dim LogFile As String = IO.Path.Combine(PluginDir, "ActLook_" & Environ("USERNAME") & ".log")
         IO.Directory.CreateDirectory(PluginDir)
         IO.File.Delete(LogFile)
         Try
@@ -135,6 +136,22 @@ Public Class MappingSettingsTests
         Assert.Equal(0, Logic.Config.LastEntriesNotes)
         Assert.False(Logic.Config.SetMarks)
         Assert.False(Logic.LoadConfig(TempFile("<ActLookConfig>")))
+    End Sub
+
+    <Fact>
+    Public Sub PasswordsAreNotSavedInPlainText()
+        Dim Name As String = TempFile("<ActLookConfig><ActPassword>Plain1</ActPassword></ActLookConfig>")
+        Assert.True(Logic.LoadConfig(Name))
+        Assert.Equal("Plain1", Logic.Config.ActPassword)
+        Logic.Config.ProfilePassword = "Geheim2"
+        Assert.True(Logic.SaveConfig(Name))
+        Assert.DoesNotContain("Plain1", IO.File.ReadAllText(Name))
+        Assert.DoesNotContain("Geheim2", IO.File.ReadAllText(Name))
+        Logic.Config.ActPassword = ""
+        Logic.Config.ProfilePassword = ""
+        Assert.True(Logic.LoadConfig(Name))
+        Assert.Equal("Plain1", Logic.Config.ActPassword)
+        Assert.Equal("Geheim2", Logic.Config.ProfilePassword)
     End Sub
 
     <Fact>
