@@ -43,8 +43,7 @@ Public Class clsOrgIDs
             ' Out-of-range indexes, including the -1 from IndexByID, return a new placeholder
             ' (OlIndex -1, empty ActID and Info) instead of throwing. It is not stored, so
             ' changes made to it are lost.
-            Dim ret As New clsOrgID(-1, String.Empty)
-            If i < 0 Or i >= col.Count Then Return ret
+            If i < 0 Or i >= col.Count Then Return New clsOrgID(-1, String.Empty)
 
             Return CType(col(i), clsOrgID)
 

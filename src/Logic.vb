@@ -397,8 +397,7 @@ Public Class Logic
                 ' The path is AppStr.Path.Log from GetAppPath, which runs before LoadConfig can
                 ' set WithLog. The file is opened in append mode and closed after each message,
                 ' and write errors are dropped.
-                Dim strFName As String = AppStr.Path.Log
-                Dim SWriter As New System.IO.StreamWriter(strFName, True, System.Text.Encoding.UTF8)
+                Dim SWriter As New System.IO.StreamWriter(AppStr.Path.Log, True, System.Text.Encoding.UTF8)
                 SWriter.WriteLine(Now.ToString & " : " & Message)
                 SWriter.Close()
             Catch Ex As Exception

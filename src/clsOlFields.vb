@@ -249,12 +249,10 @@ Public Class clsOlFields
     '
     Default Public ReadOnly Property Item(ByVal i As Integer) As clsOlField
         Get
-            ' A new blank field is built on every access, even for a valid index.
-            Dim NullObj As New clsOlField(String.Empty, String.Empty, String.Empty, String.Empty)
-            ' An index out of range gives the blank field instead of an exception. Anything
+            ' An index out of range gives a new blank field instead of an exception. Anything
             ' written to it, such as ActIndex, is not stored in the list.
             If ((i < 0) Or (i >= Me.col.Count)) Then
-                Return NullObj
+                Return New clsOlField(String.Empty, String.Empty, String.Empty, String.Empty)
             Else
                 Return CType(Me.col.Item(i), clsOlField)
             End If

@@ -34,9 +34,9 @@ Partial Public Class formMain
 
 
         Dim bln_Success As Boolean = True
-        Dim int_NumSucessful As Integer = 0
-        Dim int_NumExists As Integer = 0
-        Dim int_NumBirthdays As Integer = 0
+        Dim int_NumUpdated As Integer = 0
+        Dim int_NumCreated As Integer = 0
+        Dim int_NumActivityItems As Integer = 0
 
 
         Dim int_Index As Integer
@@ -140,8 +140,8 @@ Partial Public Class formMain
             Dim olFolder As Microsoft.Office.Interop.Outlook.MAPIFolder
 
             Dim OrgObjItem As Object
-            Dim olCollApp As Object
-            Dim olCollTask As Object
+            Dim olAppointmentItem As Object
+            Dim olTaskItem As Object
             Dim CItem As Object
             Dim olColl As Object
             Dim olCollTasks As Object
@@ -153,7 +153,7 @@ Partial Public Class formMain
             Dim rtbConvert As New RichTextBox
             ' Keys (ActivityId + occurrence time) of activities already written during this run,
             ' across all contacts.
-            Dim myLastContactId As New System.Collections.ArrayList
+            Dim myExportedActivities As New System.Collections.ArrayList
             Dim myTempBody As String
             Dim myResetFirst As Boolean = False
 
@@ -234,7 +234,7 @@ Partial Public Class formMain
                     Me.ShowStatus(AppStr.StatusMsg.RemoveOldActivities)
                     int_Step = 102 'markierung für exceptionhandling
 
-                    olCollAppointments = GetActivitesFolder.Folder.Items
+                    olCollAppointments = GetActivitiesFolder.Folder.Items
 
                     ' Go backwards from Count to 1. Outlook Items are 1-based, and deleting an
                     ' item moves every later item down one index. Going forwards would skip the
@@ -242,9 +242,9 @@ Partial Public Class formMain
                     For int_CountOlItem As Long = olCollAppointments.Count To 1 Step -1
                         int_Step = 103 'markierung für exceptionhandling
                         Try
-                            olCollApp = olCollAppointments(int_CountOlItem)
-                            If Not olCollApp Is Nothing Then
-                                If TypeOf olCollApp Is Microsoft.Office.Interop.Outlook.AppointmentItem Then
+                            olAppointmentItem = olCollAppointments(int_CountOlItem)
+                            If Not olAppointmentItem Is Nothing Then
+                                If TypeOf olAppointmentItem Is Microsoft.Office.Interop.Outlook.AppointmentItem Then
 
                                     ' Only items whose Categories equals exactly "<Act!>" are
                                     ' deleted. That is the tag put on every birthday, task and
@@ -252,10 +252,10 @@ Partial Public Class formMain
                                     ' never touched, and so are items where more categories were
                                     ' added next to the tag, because the comparison is on the
                                     ' whole string.
-                                    If olCollApp.Categories = "<Act!>" Then
+                                    If olAppointmentItem.Categories = "<Act!>" Then
                                         int_Step = 104 'markierung für exceptionhandling
                                         Try
-                                            olCollApp.Delete()
+                                            olAppointmentItem.Delete()
                                             int_NumDeleted = int_NumDeleted + 1
                                         Catch ex As Exception
                                         End Try
@@ -270,12 +270,12 @@ Partial Public Class formMain
                             ' Release the wrapper for each item right away, so the loop does not
                             ' keep one live COM reference per item. The Try absorbs
                             ' ReleaseComObject failing when the variable is Nothing.
-                            Marshal.ReleaseComObject(olCollApp)
+                            Marshal.ReleaseComObject(olAppointmentItem)
                         Catch ex2 As Exception
                         End Try
                     Next
 
-                    olCollApp = Nothing
+                    olAppointmentItem = Nothing
                     ' Force a collection so the released wrappers are cleaned up before the task
                     ' folder is walked.
                     GC.Collect()
@@ -293,12 +293,12 @@ Partial Public Class formMain
                                 ' Only TaskItem objects are checked. Other item types in the task
                                 ' folder are left alone.
                                 If TypeOf olCollTasks(int_CountOlTask) Is Microsoft.Office.Interop.Outlook.TaskItem Then
-                                    olCollTask = olCollTasks(int_CountOlTask)
+                                    olTaskItem = olCollTasks(int_CountOlTask)
 
-                                    If olCollTask.Categories = "<Act!>" Then
+                                    If olTaskItem.Categories = "<Act!>" Then
                                         int_Step = 504 'markierung für exceptionhandling
                                         Try
-                                            olCollTask.Delete()
+                                            olTaskItem.Delete()
                                             int_NumDeleted = int_NumDeleted + 1
                                         Catch ex As Exception
                                         End Try
@@ -311,7 +311,7 @@ Partial Public Class formMain
                             Log("Kein Act Task")
                         End Try
                         Try
-                            Marshal.ReleaseComObject(olCollTask)
+                            Marshal.ReleaseComObject(olTaskItem)
                         Catch ex As Exception
                         End Try
                     Next
@@ -434,7 +434,7 @@ Partial Public Class formMain
             int_Step = 117 'markierung für exceptionhandling
             Log("Act Kontakte übertragen")
             Me.ShowStatus(AppStr.StatusMsg.TransferActData)
-            Dim int_Step2 As Integer = 0
+            Dim int_ContactNumber As Integer = 0
 
             'hier vorbereitung
             N = cl.Count \ 100
@@ -442,17 +442,17 @@ Partial Public Class formMain
                 N = 1
             End If
             For Each c As Contacts.Contact In cl
-                int_Step2 = int_Step2 + 1
+                int_ContactNumber = int_ContactNumber + 1
                 ' Reset per contact, so a Body mapping from the previous contact is not added in
                 ' front of this one.
                 myTempBody = ""
-                Log("Kontaktdurchlauf " & int_Step2 & "/" & cl.Count & " : " & c.ID.ToString)
+                Log("Kontaktdurchlauf " & int_ContactNumber & "/" & cl.Count & " : " & c.ID.ToString)
                 'progressbar fortführen
                 int_Step = 1 'markierung für exceptionhandling
                 Me.Progbar_Add(step_count)
 
                 'resultat der mail in gui anzeigen usw
-                If int_Step2 = 1 Or int_Step2 = cl.Count Or int_Step2 Mod N = 0 Then
+                If int_ContactNumber = 1 Or int_ContactNumber = cl.Count Or int_ContactNumber Mod N = 0 Then
                     Application.DoEvents()
                     If Logic.BreakPressed Then
                         int_Step = 2 'markierung für exceptionhandling
@@ -462,14 +462,14 @@ Partial Public Class formMain
                             Me.Progbar_Close()
                             int_Step = 4 'markierung für exceptionhandling
                             'hier noch die erstellten usw anzeigen
-                            clsLog.Show(AppStr.HintMsg.Break & int_NumSucessful.ToString & AppStr.HintMsg.Done2 & int_NumExists.ToString & AppStr.HintMsg.Done3, MsgBoxStyle.Information)
+                            clsLog.Show(AppStr.HintMsg.Break & int_NumUpdated.ToString & AppStr.HintMsg.Done2 & int_NumCreated.ToString & AppStr.HintMsg.Done3, MsgBoxStyle.Information)
                             Return
                         End If
                     End If
                 End If
 
                 'hier code für eintragen der kontaktdaten
-                Dim myLastContactIDAdd As String = String.Empty
+                Dim myPreviousBody As String = String.Empty
 
                 int_Step = 5 'markierung für exceptionhandling
                 'pruefen ob kontakt existiert
@@ -491,10 +491,10 @@ Partial Public Class formMain
                         'einen neuen eintrag erstellen und befüllen
                         Log("New Record 1")
                         int_Step = 6 'markierung für exceptionhandling
-                        ' int_NumExists counts newly created Outlook items, and int_NumSucessful
+                        ' int_NumCreated counts newly created Outlook items, and int_NumUpdated
                         ' counts items found again and updated. Both feed the final summary
                         ' message.
-                        int_NumExists = int_NumExists + 1
+                        int_NumCreated = int_NumCreated + 1
                         CItem = olColl.Add
                         OrgObjItem = CItem
                         ' Prefix plus Act contact ID is what the read pass above keys on. Without
@@ -505,7 +505,7 @@ Partial Public Class formMain
                         int_Step = 7 'markierung für exceptionhandling
                         Log("Update Record")
                         int_Step = 9 'markierung für exceptionhandling
-                        int_NumSucessful = int_NumSucessful + 1
+                        int_NumUpdated = int_NumUpdated + 1
 
                         CItem = Nothing
                         Try
@@ -536,7 +536,7 @@ Partial Public Class formMain
                             Log("New Record 2")
                             int_Step = 8 'markierung für exceptionhandling
 
-                            int_NumExists = int_NumExists + 1
+                            int_NumCreated = int_NumCreated + 1
                             CItem = olColl.Add
                             OrgObjItem = CItem
                             OrgObjItem.OrganizationalIDNumber = AppStr.Logic.OrgIdAddOn & c.ID.ToString
@@ -545,7 +545,7 @@ Partial Public Class formMain
                         If Not OrgObjItem Is Nothing Then
                             If Not OrgObjItem.Body Is Nothing Then
                                 int_Step = 10 'markierung für exceptionhandling
-                                myLastContactIDAdd = OrgObjItem.Body
+                                myPreviousBody = OrgObjItem.Body
                             End If
                         End If
 
@@ -1374,7 +1374,7 @@ Partial Public Class formMain
                             End Try
 
                             int_Step = 23 'markierung für exceptionhandling
-                            Dim strTemp As String = String.Empty
+                            Dim strNotesAndHistories As String = String.Empty
                             'wenn gewünscht notizen abarbeiten
                             If Logic.Config.AddNotes Then
                                 int_Step = 24 'markierung für exceptionhandling
@@ -1406,18 +1406,18 @@ Partial Public Class formMain
                                         ' NoteSeparator goes between entries, never before the
                                         ' first. Example: "date1: text1" + NoteSeparator + "date2:
                                         ' text2".
-                                        If strTemp.Length > 0 Then
-                                            strTemp = strTemp & AppStr.Logic.NoteSeparator & nO.DisplayDate.ToString & ": " & strNoteText
+                                        If strNotesAndHistories.Length > 0 Then
+                                            strNotesAndHistories = strNotesAndHistories & AppStr.Logic.NoteSeparator & nO.DisplayDate.ToString & ": " & strNoteText
                                         Else
                                             'erste id
-                                            strTemp = strTemp & nO.DisplayDate.ToString & ": " & strNoteText
+                                            strNotesAndHistories = strNotesAndHistories & nO.DisplayDate.ToString & ": " & strNoteText
                                         End If
                                         int_Step = 28 'markierung für exceptionhandling
                                         ' Only the attachment's file name is added, on its own
                                         ' line. The file itself is not copied.
                                         If nO.HasAttachment = True Then
                                             'Attachment adden
-                                            strTemp = strTemp & vbCrLf & nO.Attachment.FileName
+                                            strNotesAndHistories = strNotesAndHistories & vbCrLf & nO.Attachment.FileName
                                         End If
                                     End If
                                     ' Stop after udNotes notes. Example: udNotes = 5 keeps the
@@ -1433,8 +1433,8 @@ Partial Public Class formMain
                                 Log(">>>History")
                                 ' The line of plus signs separates notes from history and is added
                                 ' only when some note text was collected.
-                                If strTemp <> "" Then
-                                    strTemp = strTemp & vbCrLf & vbCrLf & "++++++++++++++++++++++++++++++++++++++++++++++++++++++" & vbCrLf
+                                If strNotesAndHistories <> "" Then
+                                    strNotesAndHistories = strNotesAndHistories & vbCrLf & vbCrLf & "++++++++++++++++++++++++++++++++++++++++++++++++++++++" & vbCrLf
                                 End If
 
                                 ' A failure while reading histories is logged and does not stop
@@ -1461,17 +1461,17 @@ Partial Public Class formMain
                                             End If
 
 
-                                            If strTemp.Length > 0 Then
+                                            If strNotesAndHistories.Length > 0 Then
                                                 ' Each history entry reads "start time: history type
                                                 ' - text", with the same separator rule as the
                                                 ' notes.
-                                                strTemp = strTemp & AppStr.Logic.NoteSeparator & ho.StartTime.ToString & ": " & ho.HistoryType.Name & " - " & strNoteText
+                                                strNotesAndHistories = strNotesAndHistories & AppStr.Logic.NoteSeparator & ho.StartTime.ToString & ": " & ho.HistoryType.Name & " - " & strNoteText
                                             Else
-                                                strTemp = strTemp & ho.StartTime.ToString & ": " & ho.HistoryType.Name & " - " & strNoteText
+                                                strNotesAndHistories = strNotesAndHistories & ho.StartTime.ToString & ": " & ho.HistoryType.Name & " - " & strNoteText
                                             End If
                                             If ho.HasAttachment = True Then
                                                 'Attachment adden
-                                                strTemp = strTemp & vbCrLf & ho.AttachmentFileName
+                                                strNotesAndHistories = strNotesAndHistories & vbCrLf & ho.AttachmentFileName
                                             End If
                                         End If
                                         ' Same limit as for notes: stop after udHistory entries,
@@ -1491,43 +1491,43 @@ Partial Public Class formMain
                             Try
                                 'Notiz nach dem body in die infobox (notes) setzen
                                 Log("History PostProcess")
-                                myLastContactIDAdd = ""
-                                If myLastContactIDAdd.Length > 0 Then
+                                myPreviousBody = ""
+                                If myPreviousBody.Length > 0 Then
                                     int_Step = 30 'markierung für exceptionhandling
-                                    If myLastContactIDAdd.StartsWith(AppStr.Logic.BodyMark_de) Then
-                                        If myLastContactIDAdd.Length > AppStr.Logic.BodyMark_de.Length Then
+                                    If myPreviousBody.StartsWith(AppStr.Logic.BodyMark_de) Then
+                                        If myPreviousBody.Length > AppStr.Logic.BodyMark_de.Length Then
                                             int_Step = 31 'markierung für exceptionhandling
-                                            myLastContactIDAdd = myLastContactIDAdd.Substring(AppStr.Logic.BodyMark_de.Length)
-                                            If myLastContactIDAdd.StartsWith(AppStr.Logic.NoteSeparator) Then
+                                            myPreviousBody = myPreviousBody.Substring(AppStr.Logic.BodyMark_de.Length)
+                                            If myPreviousBody.StartsWith(AppStr.Logic.NoteSeparator) Then
                                                 int_Step = 32 'markierung für exceptionhandling
-                                                If myLastContactIDAdd.Length > AppStr.Logic.NoteSeparator.Length Then
-                                                    myLastContactIDAdd = myLastContactIDAdd.Substring(AppStr.Logic.NoteSeparator.Length)
+                                                If myPreviousBody.Length > AppStr.Logic.NoteSeparator.Length Then
+                                                    myPreviousBody = myPreviousBody.Substring(AppStr.Logic.NoteSeparator.Length)
                                                 Else
-                                                    myLastContactIDAdd = String.Empty
+                                                    myPreviousBody = String.Empty
                                                 End If
                                             End If
                                         Else
                                             int_Step = 33 'markierung für exceptionhandling
-                                            myLastContactIDAdd = String.Empty
+                                            myPreviousBody = String.Empty
                                         End If
                                     End If
                                     int_Step = 34 'markierung für exceptionhandling
-                                    If myLastContactIDAdd.StartsWith(AppStr.Logic.BodyMark_en) Then
+                                    If myPreviousBody.StartsWith(AppStr.Logic.BodyMark_en) Then
                                         int_Step = 35 'markierung für exceptionhandling
-                                        If myLastContactIDAdd.Length > AppStr.Logic.BodyMark_en.Length Then
+                                        If myPreviousBody.Length > AppStr.Logic.BodyMark_en.Length Then
                                             int_Step = 36 'markierung für exceptionhandling
-                                            myLastContactIDAdd = myLastContactIDAdd.Substring(AppStr.Logic.BodyMark_en.Length)
-                                            If myLastContactIDAdd.StartsWith(AppStr.Logic.NoteSeparator) Then
+                                            myPreviousBody = myPreviousBody.Substring(AppStr.Logic.BodyMark_en.Length)
+                                            If myPreviousBody.StartsWith(AppStr.Logic.NoteSeparator) Then
                                                 int_Step = 37 'markierung für exceptionhandling
-                                                If myLastContactIDAdd.Length > AppStr.Logic.NoteSeparator.Length Then
+                                                If myPreviousBody.Length > AppStr.Logic.NoteSeparator.Length Then
                                                     int_Step = 38 'markierung für exceptionhandling
-                                                    myLastContactIDAdd = myLastContactIDAdd.Substring(AppStr.Logic.NoteSeparator.Length)
+                                                    myPreviousBody = myPreviousBody.Substring(AppStr.Logic.NoteSeparator.Length)
                                                 Else
-                                                    myLastContactIDAdd = String.Empty
+                                                    myPreviousBody = String.Empty
                                                 End If
                                             End If
                                         Else
-                                            myLastContactIDAdd = String.Empty
+                                            myPreviousBody = String.Empty
                                         End If
                                     End If
                                 End If
@@ -1538,20 +1538,20 @@ Partial Public Class formMain
                                 ' notes and no history, the body is just BodyMark.
                                 If Logic.Config.SetMarks Then
                                     int_Step = 40 'markierung für exceptionhandling
-                                    If strTemp.Length > 0 Then
+                                    If strNotesAndHistories.Length > 0 Then
                                         int_Step = 41 'markierung für exceptionhandling
-                                        If myLastContactIDAdd.Length > 0 Then
+                                        If myPreviousBody.Length > 0 Then
                                             int_Step = 42 'markierung für exceptionhandling
-                                            OrgObjItem.Body = AppStr.Logic.BodyMark & AppStr.Logic.NoteSeparator & strTemp & AppStr.Logic.NoteSeparator & myLastContactIDAdd
+                                            OrgObjItem.Body = AppStr.Logic.BodyMark & AppStr.Logic.NoteSeparator & strNotesAndHistories & AppStr.Logic.NoteSeparator & myPreviousBody
                                         Else
                                             int_Step = 43 'markierung für exceptionhandling
-                                            OrgObjItem.Body = AppStr.Logic.BodyMark & AppStr.Logic.NoteSeparator & strTemp
+                                            OrgObjItem.Body = AppStr.Logic.BodyMark & AppStr.Logic.NoteSeparator & strNotesAndHistories
                                         End If
                                     Else
                                         int_Step = 44 'markierung für exceptionhandling
-                                        If myLastContactIDAdd.Length > 0 Then
+                                        If myPreviousBody.Length > 0 Then
                                             int_Step = 45 'markierung für exceptionhandling
-                                            OrgObjItem.Body = AppStr.Logic.BodyMark & AppStr.Logic.NoteSeparator & myLastContactIDAdd
+                                            OrgObjItem.Body = AppStr.Logic.BodyMark & AppStr.Logic.NoteSeparator & myPreviousBody
                                         Else
                                             int_Step = 46 'markierung für exceptionhandling
                                             OrgObjItem.Body = AppStr.Logic.BodyMark
@@ -1559,18 +1559,18 @@ Partial Public Class formMain
                                     End If
                                 Else
                                     int_Step = 47 'markierung für exceptionhandling
-                                    If strTemp.Length > 0 Then
+                                    If strNotesAndHistories.Length > 0 Then
                                         int_Step = 48 'markierung für exceptionhandling
-                                        If myLastContactIDAdd.Length > 0 Then
+                                        If myPreviousBody.Length > 0 Then
                                             int_Step = 49 'markierung für exceptionhandling
-                                            OrgObjItem.Body = strTemp & AppStr.Logic.NoteSeparator & myLastContactIDAdd
+                                            OrgObjItem.Body = strNotesAndHistories & AppStr.Logic.NoteSeparator & myPreviousBody
                                         Else
                                             int_Step = 50 'markierung für exceptionhandling
-                                            OrgObjItem.Body = strTemp
+                                            OrgObjItem.Body = strNotesAndHistories
                                         End If
                                     Else
                                         int_Step = 51 'markierung für exceptionhandling
-                                        OrgObjItem.Body = myLastContactIDAdd
+                                        OrgObjItem.Body = myPreviousBody
                                     End If
 
                                 End If
@@ -1632,8 +1632,8 @@ Partial Public Class formMain
                                         Log("Add Birthday -> " & dtmBirthday.ToString)
                                         'Geburtstag als all day termin einfügen...
                                         CItem = olCollAppointments.Add
-                                        olCollApp = CItem
-                                        With olCollApp
+                                        olAppointmentItem = CItem
+                                        With olAppointmentItem
                                             ' Start at midnight of the birth date. With the yearly
                                             ' recurrence below, starting there and with no end
                                             ' date, the appointment shows every year on that day
@@ -1673,7 +1673,7 @@ Partial Public Class formMain
                                             ' This tag makes the next run delete the item again in
                                             ' the cleanup pass above, before it is created afresh.
                                             .Categories = "<Act!>"
-                                            int_NumBirthdays = int_NumBirthdays + 1
+                                            int_NumActivityItems = int_NumActivityItems + 1
                                             .AllDayEvent = True
                                             .Save()
                                         End With
@@ -1728,7 +1728,7 @@ Partial Public Class formMain
 
                         Dim intTaskLoopCount As Integer = 0
                         Dim strTaskUser As String
-                        Dim bolAccepptedTaskUser As Boolean
+                        Dim bolAcceptedTaskUser As Boolean
 
                         For Each aO In arr
                             int_Step = 56 'markierung für exceptionhandling
@@ -1754,18 +1754,18 @@ Partial Public Class formMain
                                 Log("ScheduledWith Users : " & strTaskUser)
 
                                 'test ob schon erledigt
-                                If Not myLastContactId.Contains(aO.ActivityId.ToString & aO.PreEditOccurTime.ToString) Then
+                                If Not myExportedActivities.Contains(aO.ActivityId.ToString & aO.PreEditOccurTime.ToString) Then
 
                                     'prüfen ob benutzer zugordnet
-                                    bolAccepptedTaskUser = False
+                                    bolAcceptedTaskUser = False
                                     ' An activity is taken when it is scheduled for an export
                                     ' user, or when any export user is among its user contacts.
                                     If myExportUsers.Contains(aO.ScheduledFor) Then
-                                        bolAccepptedTaskUser = True
+                                        bolAcceptedTaskUser = True
                                     Else
                                         For Each strUser As String In myExportUsers
                                             If strTaskUser.IndexOf("|" & strUser & "|") <> -1 Then
-                                                bolAccepptedTaskUser = True
+                                                bolAcceptedTaskUser = True
                                                 Exit For
                                             End If
                                         Next
@@ -1773,7 +1773,7 @@ Partial Public Class formMain
 
                                     ' Cleared activities are never exported, even for accepted
                                     ' users.
-                                    If bolAccepptedTaskUser = True And Not aO.IsCleared Then
+                                    If bolAcceptedTaskUser = True And Not aO.IsCleared Then
                                         Log("Take it")
                                         int_Step = 57 'markierung für exceptionhandling
 
@@ -1787,8 +1787,8 @@ Partial Public Class formMain
 
                                             Log("Export Task Type-> " & aO.Type.Name)
                                             CItem = olCollTasks.Add
-                                            olCollTask = CItem
-                                            With olCollTask
+                                            olTaskItem = CItem
+                                            With olTaskItem
 
                                                 ' A task gets the activity's end time as both its
                                                 ' start date and its due date.
@@ -1848,15 +1848,15 @@ Partial Public Class formMain
                                                 End If
 
                                                 .Categories = "<Act!>"
-                                                ' int_NumBirthdays also grows for every exported
+                                                ' int_NumActivityItems also grows for every exported
                                                 ' task and calendar item, so the number in the final
                                                 ' summary covers birthdays and activities together.
-                                                int_NumBirthdays = int_NumBirthdays + 1
+                                                int_NumActivityItems = int_NumActivityItems + 1
                                                 intNumActivities = intNumActivities + 1
                                                 .Save()
                                                 Log("Activity Task " & intTaskLoopCount & " saved")
                                                 'marking it transfered to not make it twice
-                                                myLastContactId.Add(aO.ActivityId.ToString & aO.PreEditOccurTime.ToString)
+                                                myExportedActivities.Add(aO.ActivityId.ToString & aO.PreEditOccurTime.ToString)
                                             End With
 
                                         Else
@@ -1864,11 +1864,11 @@ Partial Public Class formMain
                                             Log("Export Calendar Type-> " & aO.Type.Name)
 
                                             CItem = olCollAppointments.Add
-                                            olCollApp = CItem
+                                            olAppointmentItem = CItem
                                             ' int_ActStep is logged when this block fails, showing
                                             ' which property assignment was reached.
                                             int_ActStep = 1
-                                            With olCollApp
+                                            With olAppointmentItem
 
                                                 ' Start and end are swapped when the occurrence time
                                                 ' is later than the end time, so Outlook always gets
@@ -1946,7 +1946,7 @@ Partial Public Class formMain
                                                 ' Same tag as for birthdays and tasks, so this item
                                                 ' is removed by the next run's cleanup.
                                                 .Categories = "<Act!>"
-                                                int_NumBirthdays = int_NumBirthdays + 1
+                                                int_NumActivityItems = int_NumActivityItems + 1
                                                 int_ActStep = 12
                                                 intNumActivities = intNumActivities + 1
                                                 .Save()
@@ -1954,7 +1954,7 @@ Partial Public Class formMain
                                                 Log("Activity Calendar " & intTaskLoopCount & " saved")
                                                 int_ActStep = 14
                                                 'marking it transfered to not make it twice
-                                                myLastContactId.Add(aO.ActivityId.ToString & aO.PreEditOccurTime.ToString)
+                                                myExportedActivities.Add(aO.ActivityId.ToString & aO.PreEditOccurTime.ToString)
                                                 int_ActStep = 15
                                             End With
                                         End If
@@ -1974,7 +1974,7 @@ Partial Public Class formMain
                             ' Release the COM wrappers after each activity. Failures are ignored,
                             ' because either variable can be Nothing here.
                             Try
-                                Marshal.ReleaseComObject(olCollTask)
+                                Marshal.ReleaseComObject(olTaskItem)
                                 Marshal.ReleaseComObject(CItem)
                             Catch ex As Exception
                             End Try
@@ -2016,8 +2016,8 @@ Partial Public Class formMain
 
         ' The summary shows updated, created and birthday/activity counts in that order.
         If bln_Success = True Then
-            Log(AppStr.HintMsg.Done & int_NumSucessful.ToString & AppStr.HintMsg.Done2 & int_NumExists.ToString & AppStr.HintMsg.Done3 & int_NumBirthdays.ToString & AppStr.HintMsg.Done4)
-            clsLog.Show(AppStr.HintMsg.Done & int_NumSucessful.ToString & AppStr.HintMsg.Done2 & int_NumExists.ToString & AppStr.HintMsg.Done3 & int_NumBirthdays.ToString & AppStr.HintMsg.Done4, MsgBoxStyle.Information)
+            Log(AppStr.HintMsg.Done & int_NumUpdated.ToString & AppStr.HintMsg.Done2 & int_NumCreated.ToString & AppStr.HintMsg.Done3 & int_NumActivityItems.ToString & AppStr.HintMsg.Done4)
+            clsLog.Show(AppStr.HintMsg.Done & int_NumUpdated.ToString & AppStr.HintMsg.Done2 & int_NumCreated.ToString & AppStr.HintMsg.Done3 & int_NumActivityItems.ToString & AppStr.HintMsg.Done4, MsgBoxStyle.Information)
         Else
             Log(AppStr.ErrorMsg.Export)
             clsLog.Show(AppStr.ErrorMsg.Export, MsgBoxStyle.Critical)

@@ -21,35 +21,35 @@ Partial Public Class formMain
 
             Logic.OutlookFolders = Logic.ReadOutlookFolders(Microsoft.Office.Interop.Outlook.OlItemType.olContactItem)
             Dim i As Integer
-            Dim zfolder As String
-            Dim colui As Janus.Windows.EditControls.UIComboBoxItem
+            Dim FolderName As String
+            Dim ComboItem As Janus.Windows.EditControls.UIComboBoxItem
             For i = 0 To Logic.OutlookFolders.Count - 1
-                zfolder = Logic.OutlookFolders.Item(i).Name
-                Log("Activities Folder " & zfolder)
-                colui = New Janus.Windows.EditControls.UIComboBoxItem
-                colui.Text = zfolder
-                colui.Value = zfolder
-                ComboOutlookFolder.Items.Add(colui)
+                FolderName = Logic.OutlookFolders.Item(i).Name
+                Log("Activities Folder " & FolderName)
+                ComboItem = New Janus.Windows.EditControls.UIComboBoxItem
+                ComboItem.Text = FolderName
+                ComboItem.Value = FolderName
+                ComboOutlookFolder.Items.Add(ComboItem)
             Next
 
             Logic.OutlookFoldersActivities = Logic.ReadOutlookFolders(Microsoft.Office.Interop.Outlook.OlItemType.olAppointmentItem)
             For i = 0 To Logic.OutlookFoldersActivities.Count - 1
-                zfolder = Logic.OutlookFoldersActivities.Item(i).Name
-                Log("Calendar Folder " & zfolder)
-                colui = New Janus.Windows.EditControls.UIComboBoxItem
-                colui.Text = zfolder
-                colui.Value = zfolder
-                comboOutlookFolderCalendar.Items.Add(colui)
+                FolderName = Logic.OutlookFoldersActivities.Item(i).Name
+                Log("Calendar Folder " & FolderName)
+                ComboItem = New Janus.Windows.EditControls.UIComboBoxItem
+                ComboItem.Text = FolderName
+                ComboItem.Value = FolderName
+                comboOutlookFolderCalendar.Items.Add(ComboItem)
             Next
 
             Logic.OutlookFoldersTask = Logic.ReadOutlookFolders(Microsoft.Office.Interop.Outlook.OlItemType.olTaskItem)
             For i = 0 To Logic.OutlookFoldersTask.Count - 1
-                zfolder = Logic.OutlookFoldersTask.Item(i).Name
-                Log("Task Folder " & zfolder)
-                colui = New Janus.Windows.EditControls.UIComboBoxItem
-                colui.Text = zfolder
-                colui.Value = zfolder
-                comboOutlookFolderTask.Items.Add(colui)
+                FolderName = Logic.OutlookFoldersTask.Item(i).Name
+                Log("Task Folder " & FolderName)
+                ComboItem = New Janus.Windows.EditControls.UIComboBoxItem
+                ComboItem.Text = FolderName
+                ComboItem.Value = FolderName
+                comboOutlookFolderTask.Items.Add(ComboItem)
             Next
 
 
@@ -234,7 +234,7 @@ Partial Public Class formMain
         System.Windows.Forms.Application.DoEvents()
     End Sub
 
-    Private Function GetActivitesFolder() As clsOlFolder
+    Private Function GetActivitiesFolder() As clsOlFolder
         If Logic.Config.ActivitiesFolder.Trim <> "" Then
             For i As Integer = 0 To Logic.OutlookFoldersActivities.Count - 1
                 Dim z As clsOlFolder = Logic.OutlookFoldersActivities.Item(i)

@@ -10,8 +10,8 @@ Partial Public Class formMain
     Private Function GetPhone(ByVal ID As Guid) As String
         Dim oActPhone As String = ""
         Try
-            Dim ContactID As Contact = AM.GetContactByID(ID)
-            oActPhone = " " & Trim(CStr(AM.nz(ContactID.Fields("TBL_CONTACT.BUSINESS_PHONE", True), "")))
+            Dim oContact As Contact = AM.GetContactByID(ID)
+            oActPhone = " " & Trim(CStr(AM.nz(oContact.Fields("TBL_CONTACT.BUSINESS_PHONE", True), "")))
         Catch ex As Exception
 
         End Try
@@ -42,27 +42,19 @@ Partial Public Class formMain
     End Sub
 
     Private Sub linkWebsite_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles linkWebsite.LinkClicked
-        Dim oMail As String
-        oMail = "http://www.vendor.example"
-        System.Diagnostics.Process.Start(oMail)
+        System.Diagnostics.Process.Start("http://www.vendor.example")
     End Sub
 
     Private Sub linkeMail_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles linkeMail.LinkClicked
-        Dim oMail As String
-        oMail = "Mailto:info@vendor.example"
-        System.Diagnostics.Process.Start(oMail)
+        System.Diagnostics.Process.Start("Mailto:info@vendor.example")
     End Sub
 
     Private Sub cmdHomePage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdHomePage.Click
-        Dim oMail As String
-        oMail = "http://www.vendor.example"
-        System.Diagnostics.Process.Start(oMail)
+        System.Diagnostics.Process.Start("http://www.vendor.example")
     End Sub
 
     Private Sub cmdMail_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdMail.Click
-        Dim oMail As String
-        oMail = "Mailto:info@vendor.example"
-        System.Diagnostics.Process.Start(oMail)
+        System.Diagnostics.Process.Start("Mailto:info@vendor.example")
     End Sub
 
     Private Sub cmdLangDeutsch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdLangDeutsch.Click

@@ -10,8 +10,7 @@ Partial Public Class formMain
         If Config.WithLog Then
             Try
                 Dim Log As System.IO.StreamWriter
-                Dim LogFileName As String = AppStr.Path.Log
-                Log = New System.IO.StreamWriter(LogFileName, True, System.Text.Encoding.UTF8)
+                Log = New System.IO.StreamWriter(AppStr.Path.Log, True, System.Text.Encoding.UTF8)
                 Log.WriteLine(Now.ToString & " : " & Message)
                 Log.Close()
             Catch ex As Exception
@@ -314,17 +313,17 @@ Partial Public Class formMain
 
     Private Sub InitGridTable()
         Dim column As DataColumn
-        Dim TestL As DataTable
+        Dim LinksTable As DataTable
 
-        TestL = New DataTable()
+        LinksTable = New DataTable()
 
         column = New DataColumn(AppStr.GUI.GridOutlook, GetType(String))
-        TestL.Columns.Add(column)
+        LinksTable.Columns.Add(column)
 
         column = New DataColumn(AppStr.GUI.GridAct, GetType(String))
-        TestL.Columns.Add(column)
+        LinksTable.Columns.Add(column)
 
-        Logic.DataSet_ActLookLinks.Tables.Add(TestL)
+        Logic.DataSet_ActLookLinks.Tables.Add(LinksTable)
 
         GridField.DataSource = Logic.DataSet_ActLookLinks
         GridField.DataMember = Logic.DataSet_ActLookLinks.Tables(0).TableName
@@ -341,27 +340,27 @@ Partial Public Class formMain
         GridField.Tables(0).Columns(1).HasValueList = True
         GridField.Tables(0).Columns(1).LimitToList = True
         GridField.Tables(0).Columns(1).DefaultValue = AppStr.GUI.ValueNoActField
-        Dim GridEXValueListItem1 As Janus.Windows.GridEX.GridEXValueListItem
-        Dim GridEXValueListItemCollection1 As Janus.Windows.GridEX.GridEXValueListItemCollection
-        GridEXValueListItemCollection1 = GridField.Tables(0).Columns(1).ValueList
+        Dim ValueListItem As Janus.Windows.GridEX.GridEXValueListItem
+        Dim ValueList As Janus.Windows.GridEX.GridEXValueListItemCollection
+        ValueList = GridField.Tables(0).Columns(1).ValueList
         Dim i As Integer
         For i = 0 To Logic.ActFields.Count - 1
             With Logic.ActFields(i)
-                GridEXValueListItem1 = New Janus.Windows.GridEX.GridEXValueListItem
-                GridEXValueListItem1.Text = .DisplayName
+                ValueListItem = New Janus.Windows.GridEX.GridEXValueListItem
+                ValueListItem.Text = .DisplayName
                 ' Text and value are both the display name, so a mapping refers to an Act! field
                 ' by its display name.
-                GridEXValueListItem1.Value = .DisplayName
-                GridEXValueListItemCollection1.Add(GridEXValueListItem1)
+                ValueListItem.Value = .DisplayName
+                ValueList.Add(ValueListItem)
             End With
         Next
 
-        GridEXValueListItem1 = New Janus.Windows.GridEX.GridEXValueListItem()
-        GridEXValueListItem1.Text = AppStr.GUI.ValueNoActField
+        ValueListItem = New Janus.Windows.GridEX.GridEXValueListItem()
+        ValueListItem.Text = AppStr.GUI.ValueNoActField
         ' The "no field" entry shows localized text but stores "-".
-        GridEXValueListItem1.Value = "-" ' "(k. Zuordnung)"
-        GridEXValueListItemCollection1.Add(GridEXValueListItem1)
-        GridEXValueListItemCollection1.Sort()
+        ValueListItem.Value = "-" ' "(k. Zuordnung)"
+        ValueList.Add(ValueListItem)
+        ValueList.Sort()
 
     End Sub
 
@@ -492,10 +491,10 @@ Partial Public Class formMain
         End If
     End Sub
 
-    Private Sub cmdFieldSave_do(ByVal str As String)
+    Private Sub cmdFieldSave_do(ByVal FileName As String)
         ' The grid is read back first, so edits not yet saved are included in the file.
         Logic.OutlookFields.LoadFromDataSet(Logic.DataSet_ActLookLinks, Logic.ActFields)
-        If Not Logic.OutlookFields.SaveToFile(str, Logic.ActFields) Then
+        If Not Logic.OutlookFields.SaveToFile(FileName, Logic.ActFields) Then
             clsLog.Show(AppStr.ErrorMsg.SaveActLookLinks, MsgBoxStyle.Critical)
         End If
     End Sub
@@ -529,14 +528,11 @@ Partial Public Class formMain
 
         Logic.ActFields.Clear()
         Dim fieldtyp As String
-        Dim datatyp As Act.Framework.Database.FieldDataType
         ' Only the listed Act! field types are offered. For any other type fieldtyp stays "-", and
         ' the field is skipped.
         For Each fielddescriptor As Act.Framework.Contacts.ContactFieldDescriptor In fields
             fieldtyp = "-"
-            datatyp = CType(fielddescriptor, Act.Framework.MutableEntities.MutableEntityFieldDescriptor) _
-                            .ACTFieldType
-            Select Case datatyp
+            Select Case fielddescriptor.ACTFieldType
                 Case Act.Framework.Database.FieldDataType.Character10, _
                     Act.Framework.Database.FieldDataType.Character20, _
                     Act.Framework.Database.FieldDataType.Character255, _
@@ -558,20 +554,15 @@ Partial Public Class formMain
             End Select
 
             If fieldtyp <> "-" Then
-                Dim s As New clsActField(CType(fielddescriptor, Act.Framework.MutableEntities.MutableEntityFieldDescriptor) _
-                                            .DisplayName, CType(fielddescriptor, Act.Framework.MutableEntities.MutableEntityFieldDescriptor) _
-                                                            .TableName & "." & CType(fielddescriptor, Act.Framework.MutableEntities.MutableEntityFieldDescriptor) _
-                                                                            .ColumnName, fieldtyp)
+                Dim s As New clsActField(fielddescriptor.DisplayName, fielddescriptor.TableName & "." & fielddescriptor.ColumnName, fieldtyp)
                 Logic.ActFields.Add(s)
 
                 If fielddescriptor.Name = "TBL_CONTACT.BUSINESS_LINE1" Then
-                    Dim s2 As New clsActField(CType(fielddescriptor, Act.Framework.MutableEntities.MutableEntityFieldDescriptor) _
-                                            .DisplayName & " 1-3", fielddescriptor.Name.Replace("1", "*"), fieldtyp)
+                    Dim s2 As New clsActField(fielddescriptor.DisplayName & " 1-3", fielddescriptor.Name.Replace("1", "*"), fieldtyp)
                     Logic.ActFields.Add(s2)
                 End If
                 If fielddescriptor.Name = "TBL_CONTACT.HOME_LINE1" Then
-                    Dim s2 As New clsActField(CType(fielddescriptor, Act.Framework.MutableEntities.MutableEntityFieldDescriptor) _
-                                            .DisplayName & " 1-3", fielddescriptor.Name.Replace("1", "*"), fieldtyp)
+                    Dim s2 As New clsActField(fielddescriptor.DisplayName & " 1-3", fielddescriptor.Name.Replace("1", "*"), fieldtyp)
                     Logic.ActFields.Add(s2)
                 End If
             End If
